@@ -99,7 +99,7 @@ Public Class ISO_To_USB
 
     End Sub
 
-    Private Sub USBWatcher_EventArrived(sender As Object, e As EventArrivedEventArgs)
+    Private Sub USBWatcher_EventArrived(sender As Object, e As EventArrivedEventArgs) Handles USBWatcher.EventArrived
         For Each drive As DriveInfo In DriveInfo.GetDrives
             ' The Contains check keeps one entry per drive when several device events arrive.
             If drive.DriveType = DriveType.Removable AndAlso Not CB1.Items.Contains(drive.Name) Then

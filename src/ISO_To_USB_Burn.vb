@@ -18,6 +18,8 @@ Public Class ISO_To_USB_Burn
     Private WithEvents downloader As New System.Net.WebClient
     Private WithEvents USBWatcher As New ManagementEventWatcher("SELECT * FROM Win32_DeviceChangeEvent WHERE EventType = 2 or EventType = 3")
     Dim virtualBoxPath As String = "C:\Program Files\Oracle\VirtualBox\VirtualBox.exe"
+    ' Taken when ISO_To_USB opens this form, before ISO_To_USB closes and its CB1 is gone.
+    Private ReadOnly chosenDrive As String = ISO_To_USB.CB1.Text
     Public Declare Function GetUserName Lib "advapi32.dll" Alias "GetUserNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
     Public Declare Sub SetData Lib "..\\LIB\\UnmgdLib.dll" (ByVal x As Int16, ByVal o As Object)
     Public Function ToFuzzyByteString(ByVal bytes As Long) As String
@@ -101,7 +103,7 @@ Public Class ISO_To_USB_Burn
             USB_Format.Stop()
             lblSpeed.Text = "USB wird Formatiert ..."
 
-            Dim driveName As String = ISO_To_USB.CB1.Text & ""
+            Dim driveName As String = chosenDrive & ""
             Dim driveLetter1 As String = driveName.Replace(":", "\")
             Dim driveInfo1 As New ManagementObject(String.Format("win32_logicaldisk.deviceid='{0}'", driveLetter1))
 
@@ -113,7 +115,7 @@ Public Class ISO_To_USB_Burn
             USB_Creat.Start()
         Catch ex As Exception
             Loader.Visible = False
-            Dim driveName As String = ISO_To_USB.CB1.Text & ""
+            Dim driveName As String = chosenDrive & ""
 
             lblSpeed.Text = "Fehler: USB konnte nicht Formatiert werden (" & driveName & ")."
             Try
@@ -151,7 +153,7 @@ String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
 
             Catch ex1 As Exception
                 Try
-                    Dim USB As String = ISO_To_USB.CB1.Text & ""
+                    Dim USB As String = chosenDrive & ""
                     ' Only a bare drive letter such as "E:" or "E:\" is passed to Format; other
                     ' text is skipped without a message.
                     If Regex.IsMatch(USB, "^[A-Za-z]:\\?$") Then
@@ -271,6 +273,15 @@ String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
         End Try
 
 
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Try
+            ' Settings are saved before exiting, so anything changed in earlier steps is kept.
+            My.Settings.Save()
+            Application.Exit()
+        Catch ex As Exception
+        End Try
     End Sub
 
 End Class
