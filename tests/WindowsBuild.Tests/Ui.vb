@@ -20,13 +20,14 @@ Public MustInherit Class UiTest
 
     Protected Sub New()
         Environment.CurrentDirectory = Folder
+        Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
     End Sub
 
     Private Shared Function StartUiThread() As Control
         Dim ready As New ManualResetEvent(False)
         Dim created As Control = Nothing
-        Dim thread As New Thread(Sub()
-                                     thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Dim uiThread As New Thread(Sub()
+                                     Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
                                      Try
                                          created = New Control()
                                          Dim handle As IntPtr = created.Handle
@@ -35,9 +36,9 @@ Public MustInherit Class UiTest
                                      End Try
                                      Application.Run()
                                  End Sub)
-        thread.SetApartmentState(ApartmentState.STA)
-        thread.IsBackground = True
-        thread.Start()
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
         ready.WaitOne()
         Return created
     End Function
