@@ -30,40 +30,40 @@ Public Module INIDatei
         Dim lines As New List(Of String)
         If File.Exists(strFile) Then lines.AddRange(File.ReadAllLines(strFile))
         Dim entry As String = strKey & "=" & strValue
-        Dim nSection As Integer = FindSection(lines.ToArray(), strSection)
+        Dim nSection As Integer = FindSection(lines, strSection)
         If nSection < 0 Then
             lines.Add("[" & strSection & "]")
             lines.Add(entry)
         Else
-            Dim nLine As Integer = FindKey(lines.ToArray(), nSection, strKey)
+            Dim nLine As Integer = FindKey(lines, nSection, strKey)
             If nLine >= 0 Then
                 lines(nLine) = entry
             Else
-                lines.Insert(SectionEnd(lines.ToArray(), nSection), entry)
+                lines.Insert(SectionEnd(lines, nSection), entry)
             End If
         End If
         File.WriteAllLines(strFile, lines)
     End Sub
 
     ' Zeile der Überschrift [strSection], oder -1.
-    Private Function FindSection(ByVal lines As String(), ByVal strSection As String) As Integer
-        For i As Integer = 0 To lines.Length - 1
+    Private Function FindSection(ByVal lines As IList(Of String), ByVal strSection As String) As Integer
+        For i As Integer = 0 To lines.Count - 1
             If String.Equals(lines(i).Trim(), "[" & strSection & "]", StringComparison.OrdinalIgnoreCase) Then Return i
         Next
         Return -1
     End Function
 
     ' Erste Zeile nach dem Abschnitt, der in Zeile nSection beginnt.
-    Private Function SectionEnd(ByVal lines As String(), ByVal nSection As Integer) As Integer
+    Private Function SectionEnd(ByVal lines As IList(Of String), ByVal nSection As Integer) As Integer
         Dim i As Integer = nSection + 1
-        While i < lines.Length AndAlso Not lines(i).TrimStart().StartsWith("[")
+        While i < lines.Count AndAlso Not lines(i).TrimStart().StartsWith("[")
             i += 1
         End While
         Return i
     End Function
 
     ' Zeile des Schlüssels im Abschnitt, der in Zeile nSection beginnt, oder -1.
-    Private Function FindKey(ByVal lines As String(), ByVal nSection As Integer, ByVal strKey As String) As Integer
+    Private Function FindKey(ByVal lines As IList(Of String), ByVal nSection As Integer, ByVal strKey As String) As Integer
         If nSection < 0 Then Return -1
         For i As Integer = nSection + 1 To SectionEnd(lines, nSection) - 1
             Dim nEquals As Integer = lines(i).IndexOf("="c)
