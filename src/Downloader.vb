@@ -230,15 +230,17 @@ Public Class Downloader
     End Sub
 
     Private Sub downloader_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles fileDownloader.DownloadFileCompleted
-        ' A failed download stops here with the loader hidden. Download_100 is never started.
+        ' A failed download stops here with the loader hidden and Abbrechen enabled again.
+        ' Download_100 is never started.
         If e.Error IsNot Nothing Then
             Dim Build As String
             Dim Edition As String
             Build = INI_ReadValueFromFile("Build", "System", "", ".\Build.ini")
             Edition = INI_ReadValueFromFile("Build", "Edit", "", ".\Build.ini")
 
-            lblSpeed.Text = "Fehler beim Herunterladen der Datei: "
+            lblSpeed.Text = "Fehler beim Herunterladen der Datei: " & e.Error.Message
             Loader.Visible = False
+            Button1.Enabled = True
         Else
             Dim Build As String
             Build = INI_ReadValueFromFile("Build", "System", "", ".\Build.ini")

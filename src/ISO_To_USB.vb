@@ -108,10 +108,12 @@ Public Class ISO_To_USB
         Next
     End Sub
 
-    Private Sub USBWatcher_EventRemoved(sender As Object, e As EventArrivedEventArgs)
-        For Each drive As DriveInfo In DriveInfo.GetDrives
-            If drive.DriveType = DriveType.Removable AndAlso CB1.Items.Contains(drive.Name) Then
-                CB1.Items.Remove(drive.Name)
+    Private Sub USBWatcher_EventRemoved(sender As Object, e As EventArrivedEventArgs) Handles USBWatcher.EventArrived
+        ' The watcher raises the same event for arrivals and removals, so each event also drops
+        ' the listed drives that are no longer attached.
+        For Each drive As String In CB1.Items.Cast(Of String)().ToList()
+            If Not DriveInfo.GetDrives.Any(Function(d) d.DriveType = DriveType.Removable AndAlso d.Name = drive) Then
+                CB1.Items.Remove(drive)
             End If
         Next
     End Sub

@@ -104,14 +104,14 @@ Public Class ISO_To_USB_Burn
             lblSpeed.Text = "USB wird Formatiert ..."
 
             Dim driveName As String = chosenDrive & ""
-            Dim driveLetter1 As String = driveName.Replace(":", "\")
-            Dim driveInfo1 As New ManagementObject(String.Format("win32_logicaldisk.deviceid='{0}'", driveLetter1))
+            Dim driveLetter1 As String = driveName.TrimEnd("\"c)
+            Dim driveInfo1 As ManagementObject = New ManagementObjectSearcher(String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveLetter1)).Get().Cast(Of ManagementObject)().First()
 
 
             ' Vorhandene Format-Methode aufrufen
             driveInfo1.InvokeMethod("Format", New Object() {"NTFS", True, 4096, "USB_DRIVE", False})
-            ' Reached only if Format returned without throwing; the copy step is never started
-            ' from the fallback paths.
+            ' Reached only if Format returned without throwing; of the fallback paths, only the
+            ' WMI format starts the copy step too.
             USB_Creat.Start()
         Catch ex As Exception
             Loader.Visible = False
@@ -124,15 +124,15 @@ Public Class ISO_To_USB_Burn
                 lblSpeed.Text = "USB wird Formatiert (" & driveName & ") ..."
 
                 ' Laufwerksinformationen abrufen
-                Dim driveInfo As New ManagementObject(
-String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
+                Dim driveInfo As ManagementObject = New ManagementObjectSearcher(
+String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveName.TrimEnd("\"c))).Get().Cast(Of ManagementObject)().First()
 
                 ' Überprüfen, ob das Laufwerk bereits formatiert ist
                 Dim fileSystem As String = DirectCast(driveInfo.Properties("FileSystem").Value, String)
 
-                ' Only a file system other than NTFS throws; an empty or missing value lets the
-                ' format go ahead.
-                If Not String.IsNullOrEmpty(fileSystem) AndAlso Not fileSystem.ToUpper().Equals("NTFS") Then
+                ' Only NTFS, the file system it would be formatted to, throws; any other, empty or
+                ' missing value lets the format go ahead.
+                If Not String.IsNullOrEmpty(fileSystem) AndAlso fileSystem.ToUpper().Equals("NTFS") Then
                     Throw New Exception("Das USB-Laufwerk ist bereits formatiert oder nicht formatierbar.")
                 End If
 
@@ -149,6 +149,7 @@ String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
 
                 ' Ausgabe der Meldung
                 MessageBox.Show("Das USB-Laufwerk wurde erfolgreich formatiert.", "Erfolg", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                USB_Creat.Start()
 
 
             Catch ex1 As Exception
@@ -179,19 +180,19 @@ String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
             ' Pfad zur ISO-Datei auslesen
             Dim isoFilePath As String = INI_ReadValueFromFile("User", "Image", "", ".\User.ini")
 
-            ' Laufwerksbuchstabe für das virtuelle Laufwerk
+            ' Laufwerksbuchstabe des gewählten USB-Sticks (E aus E:\)
             Dim sourceDirectory As String = isoFilePath
-            Dim virtualDriveLetter As String = "H"
+            Dim usbDriveLetter As String = chosenDrive.Substring(0, 1)
 
             ' Diskpart-Befehle konfigurieren
             Dim diskPartCommands As String() = New String() {
                 "list disk",
-                $"select disk {virtualDriveLetter}",
+                $"select volume {usbDriveLetter}",
                 "clean",
                 "create partition primary",
                 "format fs=ntfs quick",
                 "active",
-                $"assign letter={virtualDriveLetter}",
+                $"assign letter={usbDriveLetter}",
                 "exit"
             }
             ' Externes Programm mit Diskpart-Befehlen ausführen
@@ -218,6 +219,7 @@ String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
             ' Blocks until diskpart ends, so xcopy only starts after the partition commands have
             ' run.
             diskpartProcess.WaitForExit()
+            diskpartProcess.Dispose()
 
             ' Kopieren des Dateisystems vom Quellverzeichnis zum Zielverzeichnis
 
@@ -226,7 +228,7 @@ String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
             xcopyProcess.StartInfo.FileName = "xcopy.exe"
             ' The source path is quoted so spaces survive; /s /e also copies empty subfolders, and
             ' /f lists full names.
-            xcopyProcess.StartInfo.Arguments = $"""{sourceDirectory}"" {virtualDriveLetter}\ /s /e /f"
+            xcopyProcess.StartInfo.Arguments = $"""{sourceDirectory}"" {chosenDrive} /s /e /f"
             xcopyProcess.StartInfo.UseShellExecute = False
             xcopyProcess.StartInfo.RedirectStandardInput = True
             xcopyProcess.StartInfo.RedirectStandardOutput = True
@@ -252,24 +254,30 @@ String.Format("win32_logicaldisk.deviceid='{0}'", driveName))
 
                         ' Berechnen Sie den Fortschrittsprozentsatz
                         Dim totalFiles As Integer = Integer.Parse(PB1.Maximum)
-                        ' Example: 50 files copied with Maximum 100 sets the bar to 50.
+                        ' Example: 50 files copied with Maximum 100 sets the bar to 50; more files than
+                        ' Maximum fill the bar.
                         Dim progressPercentage As Integer = CInt((copiedFiles / totalFiles) * 100)
 
                         ' Aktualisieren Sie den Fortschrittsbalken
-                        PB1.Value = progressPercentage
+                        PB1.Value = Math.Min(progressPercentage, PB1.Maximum)
                     End If
                 End If
             End While
+            ' xcopy ends with a code other than 0 when it copied nothing, e.g. a missing image.
+            Dim xcopyExitCode As Integer = xcopyProcess.ExitCode
+            xcopyProcess.Dispose()
+            If xcopyExitCode <> 0 Then Throw New Exception("Das Kopieren ist fehlgeschlagen (xcopy: " & xcopyExitCode & ").")
 
             ' Sobald das Kopieren abgeschlossen ist
             lblSpeed.Text = "Windows erfolgreich auf USB-Stick installiert."
             ' Laden-Gif ausblenden
             Loader.Visible = False
-            ' Only re-enabled on success; any exception in this handler is swallowed and leaves
-            ' the button state unchanged.
+            ' Only re-enabled on success; an exception in this handler is shown as an error and
+            ' leaves the button state unchanged.
             Button1.Enabled = True
         Catch ex As Exception
-
+            Loader.Visible = False
+            MessageBox.Show(ex.Message, "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 

@@ -1,5 +1,6 @@
-' Stand-in for WMI's ManagementObject (System.Management), which Mono cannot run. It knows only
-' win32_logicaldisk.deviceid='X', where X is a folder that stands for the drive.
+' Stand-in for WMI's ManagementObjectSearcher and ManagementObject (System.Management), which Mono
+' cannot run. It knows only SELECT * FROM Win32_Volume WHERE DriveLetter = 'X', where X is a folder
+' that stands for the drive; the query finds one volume if the folder exists, else none.
 Imports System.Text.RegularExpressions
 
 Namespace Global.System.Management
@@ -16,13 +17,45 @@ Namespace Global.System.Management
         Public Property Value As Object
     End Class
 
+    Public Class ManagementObjectSearcher
+
+        Private ReadOnly driveLetter As String
+
+        Public Sub New(query As String)
+            Dim match As Match = Regex.Match(query, "^SELECT \* FROM Win32_Volume WHERE DriveLetter\s*=\s*'(.*)'$", RegexOptions.IgnoreCase)
+            If Not match.Success Then Throw New ManagementException("Invalid query")
+            driveLetter = match.Groups(1).Value
+        End Sub
+
+        Public Function [Get]() As ManagementObjectCollection
+            Dim found As New List(Of ManagementObject)
+            If Directory.Exists(driveLetter) Then found.Add(New ManagementObject(driveLetter))
+            Return New ManagementObjectCollection(found)
+        End Function
+
+    End Class
+
+    Public Class ManagementObjectCollection
+        Implements Collections.IEnumerable
+
+        Private ReadOnly found As List(Of ManagementObject)
+
+        Friend Sub New(found As List(Of ManagementObject))
+            Me.found = found
+        End Sub
+
+        Public Function GetEnumerator() As Collections.IEnumerator Implements Collections.IEnumerable.GetEnumerator
+            Return found.GetEnumerator()
+        End Function
+
+    End Class
+
     Public Class ManagementObject
 
         Private ReadOnly deviceId As String
 
-        Public Sub New(path As String)
-            Dim match As Match = Regex.Match(path, "^win32_logicaldisk\.deviceid='(.*)'$", RegexOptions.IgnoreCase)
-            If match.Success Then deviceId = match.Groups(1).Value
+        Friend Sub New(folder As String)
+            deviceId = folder
         End Sub
 
         ''' <summary>FileSystem is the file system of the drive that holds the folder.</summary>
@@ -34,7 +67,7 @@ Namespace Global.System.Management
             End Get
         End Property
 
-        ''' <summary>Format empties the folder and returns 0, as WMI's Win32_LogicalDisk.Format does on success.</summary>
+        ''' <summary>Format empties the folder and returns 0, as WMI's Win32_Volume.Format does on success.</summary>
         Public Function InvokeMethod(methodName As String, args As Object()) As Object
             Dim folder As DirectoryInfo = Found()
             If Not String.Equals(methodName, "Format", StringComparison.OrdinalIgnoreCase) Then Throw New ManagementException("Method not found")

@@ -13,8 +13,8 @@ Module Program
                 Return
             ElseIf command = "list disk" Then
                 Console.WriteLine("  Datenträger ###  Status         Größe    Frei")
-            ElseIf command.StartsWith("select disk") Then
-                Console.WriteLine("Der angegebene Datenträger ist ungültig.")
+            ElseIf command.StartsWith("select volume") Then
+                Console.WriteLine("Das angegebene Volume ist ungültig oder nicht vorhanden.")
             Else
                 Console.WriteLine("Es ist kein Datenträger ausgewählt.")
             End If

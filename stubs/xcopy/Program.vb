@@ -5,8 +5,8 @@ Module Program
 
     Function Main(args As String()) As Integer
         Dim source As String = Local(args(0))
-        ' Mono reads the program's "H\ /s" as the one argument "H/s": a switch glued to a relative
-        ' target is cut off.
+        ' Mono reads a target such as "E:\ /s" as the one argument "E:/s": a switch glued to a
+        ' target that is not a Linux path is cut off.
         Dim target As String = Local(Text.RegularExpressions.Regex.Replace(args(1), "^([^/].*?)/[A-Za-z]$", "$1"))
         Dim count As Integer = 0
         If File.Exists(source) Then

@@ -45,8 +45,9 @@ Public Class DownloaderTests
         File.Delete(Path.Combine(Served, "Win10_22H2_German_x64.iso"))
         Dim downloader As Downloader = Choose("10", "Home")
         WaitFor(Function() downloader.lblSpeed.Text.StartsWith("Fehler"))
-        Assert.Equal("Fehler beim Herunterladen der Datei: ", Ui(Function() downloader.lblSpeed.Text))
+        Assert.Matches("^Fehler beim Herunterladen der Datei: .*404", Ui(Function() downloader.lblSpeed.Text))
         Assert.False(Ui(Function() downloader.Loader.Visible))
+        Assert.True(Ui(Function() downloader.Button1.Enabled))
     End Sub
 
 End Class
