@@ -78,7 +78,7 @@ Namespace Global.System.Management
         End Function
 
         Private Function Found() As DirectoryInfo
-            If String.IsNullOrEmpty(deviceId) OrElse Not Directory.Exists(deviceId) Then Throw New ManagementException("Not found")
+            If Not Directory.Exists(deviceId) Then Throw New ManagementException("Not found")
             Return New DirectoryInfo(deviceId)
         End Function
 
