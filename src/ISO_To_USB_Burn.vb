@@ -103,29 +103,27 @@ Public Class ISO_To_USB_Burn
             USB_Format.Stop()
             lblSpeed.Text = "USB wird Formatiert ..."
 
-            Dim driveName As String = chosenDrive & ""
-            Dim driveLetter1 As String = driveName.TrimEnd("\"c)
-            Dim driveInfo1 As ManagementObject = New ManagementObjectSearcher(String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveLetter1)).Get().Cast(Of ManagementObject)().First()
+            Dim driveLetter As String = chosenDrive.TrimEnd("\"c)
+            Dim driveInfo As ManagementObject = New ManagementObjectSearcher(String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveLetter)).Get().Cast(Of ManagementObject)().First()
 
 
             ' Vorhandene Format-Methode aufrufen
-            driveInfo1.InvokeMethod("Format", New Object() {"NTFS", True, 4096, "USB_DRIVE", False})
+            driveInfo.InvokeMethod("Format", New Object() {"NTFS", True, 4096, "USB_DRIVE", False})
             ' Reached only if Format returned without throwing; of the fallback paths, only the
             ' WMI format starts the copy step too.
             USB_Creat.Start()
         Catch ex As Exception
             Loader.Visible = False
-            Dim driveName As String = chosenDrive & ""
 
-            lblSpeed.Text = "Fehler: USB konnte nicht Formatiert werden (" & driveName & ")."
+            lblSpeed.Text = "Fehler: USB konnte nicht Formatiert werden (" & chosenDrive & ")."
             Try
                 Loader.Visible = True
 
-                lblSpeed.Text = "USB wird Formatiert (" & driveName & ") ..."
+                lblSpeed.Text = "USB wird Formatiert (" & chosenDrive & ") ..."
 
                 ' Laufwerksinformationen abrufen
                 Dim driveInfo As ManagementObject = New ManagementObjectSearcher(
-String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveName.TrimEnd("\"c))).Get().Cast(Of ManagementObject)().First()
+String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", chosenDrive.TrimEnd("\"c))).Get().Cast(Of ManagementObject)().First()
 
                 ' Überprüfen, ob das Laufwerk bereits formatiert ist
                 Dim fileSystem As String = DirectCast(driveInfo.Properties("FileSystem").Value, String)
@@ -154,11 +152,10 @@ String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveName.
 
             Catch ex1 As Exception
                 Try
-                    Dim USB As String = chosenDrive & ""
                     ' Only a bare drive letter such as "E:" or "E:\" is passed to Format; other
                     ' text is skipped without a message.
-                    If Regex.IsMatch(USB, "^[A-Za-z]:\\?$") Then
-                        Shell("Format " & USB, AppWinStyle.MinimizedFocus)
+                    If Regex.IsMatch(chosenDrive, "^[A-Za-z]:\\?$") Then
+                        Shell("Format " & chosenDrive, AppWinStyle.MinimizedFocus)
                     End If
 
                 Catch ex2 As Exception
@@ -181,7 +178,6 @@ String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveName.
             Dim isoFilePath As String = INI_ReadValueFromFile("User", "Image", "", ".\User.ini")
 
             ' Laufwerksbuchstabe des gewählten USB-Sticks (E aus E:\)
-            Dim sourceDirectory As String = isoFilePath
             Dim usbDriveLetter As String = chosenDrive.Substring(0, 1)
 
             ' Diskpart-Befehle konfigurieren
@@ -228,7 +224,7 @@ String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveName.
             xcopyProcess.StartInfo.FileName = "xcopy.exe"
             ' The source path is quoted so spaces survive; /s /e also copies empty subfolders, and
             ' /f lists full names.
-            xcopyProcess.StartInfo.Arguments = $"""{sourceDirectory}"" {chosenDrive} /s /e /f"
+            xcopyProcess.StartInfo.Arguments = $"""{isoFilePath}"" {chosenDrive} /s /e /f"
             xcopyProcess.StartInfo.UseShellExecute = False
             xcopyProcess.StartInfo.RedirectStandardInput = True
             xcopyProcess.StartInfo.RedirectStandardOutput = True
@@ -253,7 +249,7 @@ String.Format("SELECT * FROM Win32_Volume WHERE DriveLetter = '{0}'", driveName.
                         Dim copiedFiles As Integer = Integer.Parse(match.Groups(1).Value)
 
                         ' Berechnen Sie den Fortschrittsprozentsatz
-                        Dim totalFiles As Integer = Integer.Parse(PB1.Maximum)
+                        Dim totalFiles As Integer = PB1.Maximum
                         ' Example: 50 files copied with Maximum 100 sets the bar to 50; more files than
                         ' Maximum fill the bar.
                         Dim progressPercentage As Integer = CInt((copiedFiles / totalFiles) * 100)
