@@ -17,8 +17,7 @@ Public Class Downloader
     ''' and "1.5 KB". A Long cannot reach 1024 EB, so index stays inside sizes.
     ''' </summary>
     Public Function ToFuzzyByteString(ByVal bytes As Long) As String
-        Dim d As New Double
-        d = bytes
+        Dim d As Double = bytes
         Dim sizes() As String = {"{0} bytes", "{0} KB", "{0} MB", "{0} GB", "{0} TB", "{0} PB", "{0} EB"}
         Dim index As Integer = 0
         While index < sizes.Length AndAlso d >= 1024
@@ -219,7 +218,7 @@ Public Class Downloader
 
     End Sub
 
-    Private Sub downloader_DownloadProgressChanged(ByVal sender As Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles fileDownloader.DownloadProgressChanged
+    Private Sub fileDownloader_DownloadProgressChanged(ByVal sender As Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles fileDownloader.DownloadProgressChanged
         ' ProgressPercentage runs from 0 to 100, which matches PB1's default range.
         PB1.Value = e.ProgressPercentage
 
@@ -229,15 +228,10 @@ Public Class Downloader
 
     End Sub
 
-    Private Sub downloader_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles fileDownloader.DownloadFileCompleted
+    Private Sub fileDownloader_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles fileDownloader.DownloadFileCompleted
         ' A failed download stops here with the loader hidden and Abbrechen enabled again.
         ' Download_100 is never started.
         If e.Error IsNot Nothing Then
-            Dim Build As String
-            Dim Edition As String
-            Build = INI_ReadValueFromFile("Build", "System", "", ".\Build.ini")
-            Edition = INI_ReadValueFromFile("Build", "Edit", "", ".\Build.ini")
-
             lblSpeed.Text = "Fehler beim Herunterladen der Datei: " & e.Error.Message
             Loader.Visible = False
             Button1.Enabled = True
