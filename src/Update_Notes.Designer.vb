@@ -30,7 +30,7 @@ Partial Class Update_Notes
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.lblSpeed = New System.Windows.Forms.Label()
-        Me.Check64 = New System.Windows.Forms.Timer(Me.components)
+        Me.Update_Check = New System.Windows.Forms.Timer(Me.components)
         Me.Loader = New System.Windows.Forms.PictureBox()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.Panel1.SuspendLayout()
@@ -119,9 +119,9 @@ Partial Class Update_Notes
         Me.lblSpeed.Text = "Möchten sie nach ein Software - Update suchen ?"
         Me.lblSpeed.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'Check64
+        'Update_Check
         '
-        Me.Check64.Interval = 1950
+        Me.Update_Check.Interval = 1950
         '
         'Loader
         '
@@ -177,6 +177,6 @@ Partial Class Update_Notes
     Friend WithEvents Button2 As Button
     Friend WithEvents lblSpeed As Label
     Friend WithEvents Loader As PictureBox
-    Friend WithEvents Check64 As Timer
+    Friend WithEvents Update_Check As Timer
     Friend WithEvents Button3 As Button
 End Class

@@ -14,7 +14,7 @@ Public Class Update_Notes
     Private virtualBoxPath As String = "C:\Program Files\Oracle\VirtualBox\VirtualBox.exe" ' Setze hier den Pfad zu VirtualBox entsprechend deiner Installation
 
     Function ToFuzzyByteString(ByVal bytes As Long) As String
-        Dim doubleBytes As Double = CDbl(bytes)
+        Dim doubleBytes As Double = bytes
         Dim units() As String = {"{0} bytes", "{0} KB", "{0} MB", "{0} GB", "{0} TB", "{0} PB", "{0} EB"}
         Dim i As Integer = 0
 
@@ -81,7 +81,7 @@ ByVal strKey As String, ByVal strDefault As String, ByVal strFile As String) As 
         Try
             ' The spinner stays up for one timer interval (1950 ms), after which Tick undoes these
             ' steps.
-            Check64.Start()
+            Update_Check.Start()
             Loader.Visible = True
             ' Disabled so the timer cannot be restarted while it runs.
             Button2.Enabled = False
@@ -91,10 +91,10 @@ ByVal strKey As String, ByVal strDefault As String, ByVal strFile As String) As 
         End Try
     End Sub
 
-    Private Sub Check64_Tick(sender As Object, e As EventArgs) Handles Check64.Tick
+    Private Sub Update_Check_Tick(sender As Object, e As EventArgs) Handles Update_Check.Tick
         Try
             ' Stopped first so that Tick fires only once per click.
-            Check64.Stop()
+            Update_Check.Stop()
             Loader.Visible = False
             Button2.Enabled = True
             Me.Cursor = Cursors.Default
