@@ -39,7 +39,6 @@ Public Class Backround_Service
 
         ' The returned length trims the space-filled 1024-character buffer. Longer values come
         ' back cut, and a missing key yields strDefault.
-        Dim RetVal As String
         Dim strTemp As String
         Dim lngLen As Integer
 
@@ -50,11 +49,8 @@ Public Class Backround_Service
         lngLen = INIDatei.GetPrivateProfileString(strSection, strKey,
          strDefault, strTemp, strTemp.Length, strFile)
 
-        'Rückgabewert isolieren
-        RetVal = strTemp.Substring(0, lngLen)
-
-        'Rückgabewert ausgeben
-        Return RetVal
+        'Rückgabewert isolieren und ausgeben
+        Return strTemp.Substring(0, lngLen)
 
 
     End Function
@@ -74,18 +70,9 @@ Public Class Backround_Service
 
         ' Any write failure is swallowed, so the screen still loads.
         Try
-            Dim szSectionName As String = "BackgroundWorker"
-            Dim szKeyName As String = "OP_config"
-            Dim KeyValue As String = "1"
             ' The relative path resolves against the current directory, not the program folder.
-            Dim OptpathName As String = ".\BackgroundWorker.ini"
-            INIDatei.WritePrivateProfileString(szSectionName, szKeyName, KeyValue, OptpathName)
-
-            Dim szSectionName1 As String = "BackgroundWorker"
-            Dim szKeyName1 As String = "OP_boot"
-            Dim KeyValue1 As String = "1"
-            Dim OptpathName1 As String = ".\BackgroundWorker.ini"
-            INIDatei.WritePrivateProfileString(szSectionName1, szKeyName1, KeyValue1, OptpathName1)
+            INIDatei.WritePrivateProfileString("BackgroundWorker", "OP_config", "1", ".\BackgroundWorker.ini")
+            INIDatei.WritePrivateProfileString("BackgroundWorker", "OP_boot", "1", ".\BackgroundWorker.ini")
 
         Catch ex As Exception
         End Try
