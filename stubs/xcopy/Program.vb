@@ -30,7 +30,7 @@ Module Program
         Return 1
     End Function
 
-    ' Windows paths such as .\ESD\image.iso or H\ in this machine's form.
+    ' Windows paths such as .\ESD\image.iso or E:\ in this machine's form.
     Private Function Local(windowsPath As String) As String
         Return windowsPath.Replace("\"c, Path.DirectorySeparatorChar).TrimEnd(Path.DirectorySeparatorChar)
     End Function
