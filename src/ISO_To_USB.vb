@@ -111,8 +111,9 @@ Public Class ISO_To_USB
     Private Sub USBWatcher_EventRemoved(sender As Object, e As EventArrivedEventArgs) Handles USBWatcher.EventArrived
         ' The watcher raises the same event for arrivals and removals, so each event also drops
         ' the listed drives that are no longer attached.
+        Dim attached As String() = DriveInfo.GetDrives.Where(Function(d) d.DriveType = DriveType.Removable).Select(Function(d) d.Name).ToArray()
         For Each drive As String In CB1.Items.Cast(Of String)().ToList()
-            If Not DriveInfo.GetDrives.Any(Function(d) d.DriveType = DriveType.Removable AndAlso d.Name = drive) Then
+            If Not attached.Contains(drive) Then
                 CB1.Items.Remove(drive)
             End If
         Next
